@@ -1,0 +1,54 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Answers the modal dialogs that a handler opens, from a WinForms Timer on the test's thread:
+''' under Mono they are managed forms in Application.OpenForms. A message box's text is kept and
+''' the box accepted; a file dialog is accepted with the file name set on it beforehand.
+''' </summary>
+Friend Class Dialogues
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    ReadOnly minuteur As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        AddHandler minuteur.Tick, AddressOf Repondre
+        minuteur.Start()
+    End Sub
+
+    Private Sub Repondre(sender As Object, e As EventArgs)
+        For Each boite In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+            If boite.AcceptButton IsNot Nothing Then
+                CType(boite.AcceptButton, Button).PerformClick()
+            Else
+                Messages.Add(boite.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(boite))
+                boite.DialogResult = DialogResult.OK
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        minuteur.Dispose()
+    End Sub
+End Class
+
+Friend Module Aide
+    ''' <summary>form1 built and shown as the program shows it, so Form1_Load has run.</summary>
+    Function Ouvrir() As REGULMASTER.form1
+        Dim form As New REGULMASTER.form1()
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>Enter released in a text box, as the keyboard raises it.</summary>
+    Sub Entree(boite As TextBox)
+        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(boite, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    Function Lignes(liste As ListBox) As String()
+        Return liste.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
+    End Function
+End Module
