@@ -88,6 +88,29 @@ Partial Public Class form1
             longitudedeg.Select()
         End If
     End Sub
+
+    Private Sub liste1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles distancelist.SelectedIndexChanged, latitudelist1.SelectedIndexChanged, longitudelist1.SelectedIndexChanged
+        modif1 = 1
+        If eff1 = 0 Then
+            num_chang1 = sender.SelectedIndex
+            Label13.Text = num_chang1 + 1
+            distancelist.SelectedIndex = num_chang1
+            latitudelist1.SelectedIndex = num_chang1
+            longitudelist1.SelectedIndex = num_chang1
+            latitudelist2.SelectedIndex = num_chang1
+            longitudelist2.SelectedIndex = num_chang1
+            latitudelist3.SelectedIndex = num_chang1
+            longitudelist3.SelectedIndex = num_chang1
+            sender.Focus()
+            If sender Is distancelist Then
+                distgps.Select()
+            ElseIf sender Is latitudelist1 Then
+                latitudedeg.Select()
+            Else
+                longitudedeg.Select()
+            End If
+        End If
+    End Sub
     'effacer un point des listes:
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click

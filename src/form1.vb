@@ -271,4 +271,17 @@ Partial Public Class form1
             distance_text.Select()
         End If
     End Sub
+
+    ''' <summary>
+    ''' Brings the distance list to the same row, so its handler loads the row for editing.
+    ''' </summary>
+    Private Sub liste_moy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles liste_moy.SelectedIndexChanged
+        If eff = 0 Then
+            liste_dist.SelectedIndex = liste_moy.SelectedIndex
+        End If
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Form2.Show()
+    End Sub
 End Class

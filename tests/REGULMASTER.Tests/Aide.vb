@@ -48,6 +48,32 @@ Friend Module Aide
         GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(boite, {New KeyEventArgs(Keys.Enter)})
     End Sub
 
+    ''' <summary>
+    ''' Clicks a file button with a file of these lines chosen in its dialog; returns the messages
+    ''' shown.
+    ''' </summary>
+    Function Charger(bouton As Button, dialogue As FileDialog, ParamArray lignes As String()) As List(Of String)
+        dialogue.FileName = Fichier()
+        IO.File.WriteAllLines(dialogue.FileName, lignes)
+        Return Cliquer(bouton)
+    End Function
+
+    ''' <summary>
+    ''' A new file's path, in a folder of its own: Mono's file dialog can hang on closing in a folder
+    ''' that holds images.
+    ''' </summary>
+    Function Fichier() As String
+        Return IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "regulmaster-tests")).FullName, Guid.NewGuid().ToString() & ".txt")
+    End Function
+
+    ''' <summary>Clicks a button, answering what it opens; returns the messages shown.</summary>
+    Function Cliquer(bouton As Button) As List(Of String)
+        Using dialogues As New Dialogues()
+            bouton.PerformClick()
+            Return dialogues.Messages
+        End Using
+    End Function
+
     Function Lignes(liste As ListBox) As String()
         Return liste.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
     End Function

@@ -13,3 +13,49 @@ Public Class FormTests
         End Using
     End Sub
 End Class
+
+Public Class ListesTests
+    <Fact>
+    Sub Carte_ouvre_Form2_reglee_par_son_chargement()
+        Using form = Ouvrir()
+            form.Button2.PerformClick()
+            Using carte = Application.OpenForms.OfType(Of REGULMASTER.Form2)().Single()
+                Assert.Equal(14.0, carte.carte.Zoom)
+                Assert.Same(GMap.NET.MapProviders.GMapProviders.GoogleMap, carte.carte.MapProvider)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Un_clic_dans_les_moyennes_charge_la_ligne_et_Entree_la_modifie()
+        Using form = Ouvrir()
+            For Each paire In {({"45,5", "1,25"}), ({"50", "2"}), ({"60", "3"})}
+                form.moyenne_text.Text = paire(0)
+                form.distance_text.Text = paire(1)
+                Entree(form.distance_text)
+            Next
+            form.liste_moy.SelectedIndex = 1
+            Assert.Equal({"50", "2"}, {form.moyenne_text.Text, form.distance_text.Text})
+            form.moyenne_text.Text = "55"
+            form.distance_text.Text = "2,5"
+            Entree(form.moyenne_text)
+            Assert.Equal({"45,5", "55", "60"}, Lignes(form.liste_moy))
+            Assert.Equal({"1,25", "2,5", "3"}, Lignes(form.liste_dist))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Un_clic_dans_une_liste_de_points_aligne_les_sept_listes()
+        Using form = Ouvrir()
+            Charger(form.ouvrir_combine, form.OpenFileDialog1, "6.1,45.5,1", "6.2,45.6,2", "6.3,45.7,3")
+            Dim listes = {form.distancelist, form.latitudelist1, form.longitudelist1, form.latitudelist2,
+                          form.longitudelist2, form.latitudelist3, form.longitudelist3}
+            form.latitudelist1.SelectedIndex = 2
+            Assert.All(listes, Sub(l) Assert.Equal(2, l.SelectedIndex))
+            Assert.Equal("3", form.Label13.Text)
+            form.distancelist.SelectedIndex = 1
+            Assert.All(listes, Sub(l) Assert.Equal(1, l.SelectedIndex))
+            Assert.Equal("2", form.Label13.Text)
+        End Using
+    End Sub
+End Class
