@@ -20,12 +20,9 @@ Friend Class Dialogues
 
     Private Sub Repondre(sender As Object, e As EventArgs)
         For Each boite In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-            If boite.AcceptButton IsNot Nothing Then
-                CType(boite.AcceptButton, Button).PerformClick()
-            Else
-                Messages.Add(boite.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(boite))
-                boite.DialogResult = DialogResult.OK
-            End If
+            Dim texte = boite.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If texte IsNot Nothing Then Messages.Add(texte.GetValue(boite))
+            CType(boite.AcceptButton, Button).PerformClick()
         Next
     End Sub
 
