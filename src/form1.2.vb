@@ -184,6 +184,7 @@ Partial Public Class form1
         ' -1 means no row yet. It stays -1 when the zone has no data.
         num_chang = -1
         num_chang1 = -1
+        modif = 0
 
         Dim numchar As Integer
 
@@ -446,11 +447,11 @@ finiafond:
                 ' on crée un nouveau fichier
 
                 Do
-                    ' Decimal commas in the coordinates become dots so the comma can act as the
-                    ' field separator.
+                    ' Decimal commas in the coordinates and the distance become dots so the comma
+                    ' can act as the field separator.
                     lecture_liste = (Replace(longitudelist1.Items(num_list_text), ",", ".") & "," _
                                      & Replace(latitudelist1.Items(num_list_text), ",", ".") & ",") _
-                                     + distancelist.Items(num_list_text)
+                                     & Replace(distancelist.Items(num_list_text), ",", ".")
                     fichier.WriteLine(lecture_liste)
                     num_list_text = num_list_text + 1
                 Loop Until num_list_text = (num_chang1 + 1)

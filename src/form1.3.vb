@@ -184,6 +184,7 @@ Partial Public Class form1
         distgps.Text = ""
         num_chang = -1
         num_chang1 = -1
+        modif = 0
 
 
         num_moy = num_chang1_tab(numeroZR.Value)

@@ -441,7 +441,7 @@ Partial Public Class form1
             ucByte = decimal_binaire.convDecBin(ucInt)
             udByte = decimal_binaire.convDecBin(udInt)
             ' Each later test overrides the earlier ones, so the smallest bound the value is under
-            ' decides how many zeros are prefixed. For 1 to 255 the result is 8 digits.
+            ' decides how many zeros are prefixed. For 0 to 255 the result is 8 digits.
             If uaInt > 127 Then
                 uaByte = decimal_binaire.convDecBin(uaInt)
             End If
@@ -467,7 +467,7 @@ Partial Public Class form1
                 uaByte = "0000000" & decimal_binaire.convDecBin(uaInt)
             End If
             If uaInt < 1 Then
-                uaByte = "00000000" & decimal_binaire.convDecBin(uaInt)
+                uaByte = "0000000" & decimal_binaire.convDecBin(uaInt)
             End If
 
             If ubInt > 127 Then
@@ -495,7 +495,7 @@ Partial Public Class form1
                 ubByte = "0000000" & decimal_binaire.convDecBin(ubInt)
             End If
             If ubInt < 1 Then
-                ubByte = "00000000" & decimal_binaire.convDecBin(ubInt)
+                ubByte = "0000000" & decimal_binaire.convDecBin(ubInt)
             End If
             If ucInt > 127 Then
                 ucByte = decimal_binaire.convDecBin(ucInt)
@@ -522,7 +522,7 @@ Partial Public Class form1
                 ucByte = "0000000" & decimal_binaire.convDecBin(ucInt)
             End If
             If ucInt < 1 Then
-                ucByte = "00000000" & decimal_binaire.convDecBin(ucInt)
+                ucByte = "0000000" & decimal_binaire.convDecBin(ucInt)
             End If
             If udInt > 127 Then
                 udByte = decimal_binaire.convDecBin(udInt)
@@ -549,11 +549,11 @@ Partial Public Class form1
                 udByte = "0000000" & decimal_binaire.convDecBin(udInt)
             End If
             If udInt < 1 Then
-                udByte = "00000000" & decimal_binaire.convDecBin(udInt)
+                udByte = "0000000" & decimal_binaire.convDecBin(udInt)
             End If
 
-            ' Only with every byte value between 1 and 255 is this exactly 32 digits, MSB of each
-            ' byte first; the fixed indexes below depend on that width.
+            ' This is exactly 32 digits, MSB of each byte first; the fixed indexes below depend on
+            ' that width.
             ByteInt = uaByte & ubByte & ucByte & udByte 'Byte auf 4 byte
 
             For z = 0 To 15

@@ -178,6 +178,14 @@ Partial Public Class form1
             liste_moy.Items.RemoveAt(num_chang)
             liste_moy.ClearSelected()
             liste_dist.ClearSelected()
+            ' The stage's later rows move down one in the tables, as Button3 does for points.
+            For i = num_chang To 69
+                moyenne_tab(numeroZR.Value, i) = moyenne_tab(numeroZR.Value, i + 1)
+                distance_tab(numeroZR.Value, i) = distance_tab(numeroZR.Value, i + 1)
+            Next
+            ' Enter then adds a new row after the last one.
+            num_chang = liste_dist.Items.Count - 1
+            modif = 0
             Label8.Text = num_chang
         End If
         eff = 0
