@@ -71,6 +71,12 @@ Friend Module Aide
         End Using
     End Function
 
+    ''' <summary>The seven lists that show a stage's points, row for row.</summary>
+    Function ListesDePoints(form As REGULMASTER.form1) As ListBox()
+        Return {form.distancelist, form.latitudelist1, form.longitudelist1, form.latitudelist2,
+                form.longitudelist2, form.latitudelist3, form.longitudelist3}
+    End Function
+
     Function Lignes(liste As ListBox) As String()
         Return liste.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
     End Function

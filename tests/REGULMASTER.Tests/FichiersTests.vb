@@ -49,9 +49,7 @@ Public Class FichiersTests
             Charger(form.ouvrir_combine, form.OpenFileDialog1, "6.1,45.5,1", "6.2,45.6,2", "6.3,45.7,3")
             form.latitudelist2.SelectedIndex = 1
             form.Button3.PerformClick()
-            Dim listes = {form.distancelist, form.latitudelist1, form.longitudelist1, form.latitudelist2,
-                          form.longitudelist2, form.latitudelist3, form.longitudelist3}
-            Assert.All(listes, Sub(l) Assert.Equal(2, l.Items.Count))
+            Assert.All(ListesDePoints(form), Sub(l) Assert.Equal(2, l.Items.Count))
             Assert.Equal({"1", "3"}, Lignes(form.distancelist))
             form.numeroZR.Value = 2
             form.numeroZR.Value = 1

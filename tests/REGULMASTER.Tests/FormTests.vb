@@ -48,8 +48,7 @@ Public Class ListesTests
     Sub Un_clic_dans_une_liste_de_points_aligne_les_sept_listes()
         Using form = Ouvrir()
             Charger(form.ouvrir_combine, form.OpenFileDialog1, "6.1,45.5,1", "6.2,45.6,2", "6.3,45.7,3")
-            Dim listes = {form.distancelist, form.latitudelist1, form.longitudelist1, form.latitudelist2,
-                          form.longitudelist2, form.latitudelist3, form.longitudelist3}
+            Dim listes = ListesDePoints(form)
             form.latitudelist1.SelectedIndex = 2
             Assert.All(listes, Sub(l) Assert.Equal(2, l.SelectedIndex))
             Assert.Equal("3", form.Label13.Text)

@@ -9,8 +9,7 @@ Public Class TransfertTests
     End Function
 
     Private Shared Function Listes(form As REGULMASTER.form1) As String()()
-        Return {Lignes(form.distancelist), Lignes(form.latitudelist1), Lignes(form.longitudelist1), Lignes(form.latitudelist2),
-                Lignes(form.longitudelist2), Lignes(form.latitudelist3), Lignes(form.longitudelist3)}
+        Return ListesDePoints(form).Select(AddressOf Lignes).ToArray()
     End Function
 
     <Fact>
