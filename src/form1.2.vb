@@ -121,8 +121,8 @@ Partial Public Class form1
         eff1 = 1
 
         num_chang1 = latitudelist1.SelectedIndex
-        ' With no selection (-1) nothing happens, and row 0 is never removed here.
-        If num_chang1 > 0 Then
+        ' With no selection (-1) nothing happens.
+        If num_chang1 >= 0 Then
             distancelist.Items.RemoveAt(num_chang1)
             latitudelist1.Items.RemoveAt(num_chang1)
             longitudelist1.Items.RemoveAt(num_chang1)
@@ -270,7 +270,7 @@ Partial Public Class form1
                 lire.Visible = True
                 GroupBox4.Visible = False
             End If
-        Catch ex As TimeoutException
+        Catch ex As Exception
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
             SerialPort1.Close()
             Button1.Visible = False
@@ -310,7 +310,7 @@ Partial Public Class form1
                 ' Zones 1 to 60 are sent, and zone 0 never is. ProgressBar1's Maximum must be at
                 ' least 60.
                 For j = 1 To 60 Step 1
-                    ProgressBar2.Maximum = num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_chang1_tab(j), 0)
                     For i = 0 To num_chang1_tab(j)
                         ProgressBar1.Value = j
                         ProgressBar2.Value = i
@@ -353,7 +353,7 @@ Partial Public Class form1
                 Thread.Sleep(500)
 
                 For j = 1 To 60 Step 1
-                    ProgressBar2.Maximum = num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_chang1_tab(j), 0)
                     For i = 0 To num_chang1_tab(j)
                         ProgressBar1.Value = j
                         ProgressBar2.Value = i
@@ -414,8 +414,8 @@ Partial Public Class form1
                 Next
 
             End If
-        Catch ex As TimeoutException
-            ' A timeout closes the port and leaves without sending "fini1234".
+        Catch ex As Exception
+            ' A failure, such as a timeout, closes the port and leaves without sending "fini1234".
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
             SerialPort1.Close()
             Button1.Visible = False
@@ -454,7 +454,7 @@ finiafond:
                                      & Replace(distancelist.Items(num_list_text), ",", ".")
                     fichier.WriteLine(lecture_liste)
                     num_list_text = num_list_text + 1
-                Loop Until num_list_text = (num_chang1 + 1)
+                Loop Until num_list_text = (num_chang1_tab(numeroZR.Value) + 1)
 
 
                 fichier.Close()
@@ -542,8 +542,9 @@ finiafond:
                 MessageBox.Show("echec.")
                 MessageBox.Show(ex.Message)
             End Try
-            ' The point count is taken from distancelist, which this handler does not fill.
-            num_chang1 = distancelist.Items.Count - 1
+            ' The point count is the longer of distancelist, which this handler does not fill, and
+            ' the coordinates read.
+            num_chang1 = Math.Max(distancelist.Items.Count, latitudelist1.Items.Count) - 1
             num_chang1max = num_chang1
             ' Records the zone's last index so the send loops and zone switching use it.
             num_chang1_tab(numeroZR.Value) = num_chang1max

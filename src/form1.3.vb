@@ -154,7 +154,7 @@ Partial Public Class form1
 
 
             End If
-        Catch myTimeOut As TimeoutException
+        Catch ex As Exception
 
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
             SerialPort1.Close()
@@ -391,7 +391,7 @@ Partial Public Class form1
 
                 Loop
             End If
-        Catch myTimeOut As TimeoutException
+        Catch ex As Exception
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
             SerialPort1.Close()
             Button1.Visible = False
@@ -399,7 +399,7 @@ Partial Public Class form1
 
         End Try
 
-' Execution reaches this point after a mismatch and also after the Catch. After a timeout the port
+' Execution reaches this point after a mismatch and also after the Catch. After a failure the port
 ' is already closed, so no "fini1234" is sent.
 UI0:
 
@@ -544,7 +544,7 @@ UI0:
                     For j = 1 To 20
 
 
-                        ProgressBar2.Maximum = num_chang1_tab(j)
+                        ProgressBar2.Maximum = Math.Max(num_chang1_tab(j), 0)
                         ' Sends indices 0 to the last index, which is count values. A stage with
                         ' -1 sends nothing, but "suiv" still follows, so the device moves on to
                         ' the next stage.
@@ -607,7 +607,7 @@ UI0:
                     Exit Do
                 Loop
             End If
-        Catch myTimeOut As TimeoutException
+        Catch ex As Exception
 
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
             SerialPort1.Close()
@@ -619,7 +619,7 @@ UI0:
 UI0:
 
         System.Threading.Thread.Sleep(1000)
-        ' After a timeout the port is closed here, so "fini" goes out only after a finished or
+        ' After a failure the port is closed here, so "fini" goes out only after a finished or
         ' stopped send.
         If SerialPort1.IsOpen Then
             SerialPort1.Write("fini")

@@ -198,7 +198,7 @@ Partial Public Class form1
                 If modif = 0 Then
                     liste_moy.Items.Add(moyenne_text.Text)
                     liste_dist.Items.Add(distance_text.Text)
-                    num_chang = num_chang + 1
+                    num_chang = liste_dist.Items.Count - 1
                     ' For example, 45.5 is stored as 4550 and 1.25 as 1250. The conversion to
                     ' Integer rounds, and a result beyond the Integer range throws an
                     ' OverflowException.
@@ -236,7 +236,7 @@ Partial Public Class form1
                 If modif = 0 Then
                     liste_moy.Items.Add(moyenne_text.Text)
                     liste_dist.Items.Add(distance_text.Text)
-                    num_chang = num_chang + 1
+                    num_chang = liste_dist.Items.Count - 1
                     moyenne_tab(CInt(numeroZR.Value), num_chang) = (CSng(moyenne_text.Text)) * 100
                     distance_tab(CInt(numeroZR.Value), num_chang) = (CSng(distance_text.Text)) * 1000
                     moyenne_text.Text = ""

@@ -13,6 +13,12 @@ Public Class FichiersTests
             Assert.Equal({"45' 45", "44' 15"}, Lignes(form.latitudelist3))
             Assert.Equal({"6' 30", "-2' 30"}, Lignes(form.longitudelist3))
             Assert.Equal("2", form.Label13.Text)
+            ' Coordinates with no distances are still the stage's points.
+            form.numeroZR.Value = 2
+            Charger(form.choix_fichier, form.OpenFileDialog1, "6.5,45.75", "-1.5,44.25")
+            form.numeroZR.Value = 1
+            form.numeroZR.Value = 2
+            Assert.Equal({"45,75", "44,25"}, Lignes(form.latitudelist1))
         End Using
     End Sub
 
@@ -34,6 +40,7 @@ Public Class FichiersTests
         Using form = Ouvrir()
             Charger(form.ouvrir_combine, form.OpenFileDialog1, "6.1234,45.5,1.25", "-1.5,44.25,2.5")
             Dim listes = {Lignes(form.distancelist), Lignes(form.latitudelist1), Lignes(form.longitudelist1)}
+            form.latitudelist1.SelectedIndex = 0
             form.SaveFileDialog1.FileName = Fichier()
             Cliquer(form.enregistrer)
             Assert.Equal({"6.1234,45.5,1.25", "-1.5,44.25,2.5"}, IO.File.ReadAllLines(form.SaveFileDialog1.FileName))

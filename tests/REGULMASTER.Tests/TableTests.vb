@@ -23,6 +23,14 @@ Public Class TableTests
             Saisir(form, form.distance_text, "47", "1,5")
             Assert.Equal("4700", form.Label18.Text)
             Verifier(form, {"47", "50"}, {"1,5", "2"})
+            ' After an edit, Enter in either box adds a row after the last one.
+            Saisir(form, form.moyenne_text, "60", "3")
+            form.liste_dist.SelectedIndex = 1
+            Saisir(form, form.moyenne_text, "55", "2,5")
+            Saisir(form, form.distance_text, "70", "4")
+            form.numeroZR.Value = 2
+            form.numeroZR.Value = 1
+            Verifier(form, {"47", "55", "60", "70"}, {"1,5", "2,5", "3", "4"})
         End Using
     End Sub
 

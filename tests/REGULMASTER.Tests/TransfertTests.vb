@@ -13,10 +13,13 @@ Public Class TransfertTests
     End Function
 
     <Fact>
-    Sub La_connexion_montre_envoi_et_lire_et_echoue_sur_une_ligne_muette()
+    Sub La_connexion_montre_envoi_et_lire_et_echoue_sur_un_port_absent_ou_muet()
         Using form = Ouvrir()
             Connecter(form, "/dev/ttyUSB0")
             Assert.True(form.envoi.Visible And form.lire.Visible)
+        End Using
+        Using form = Ouvrir()
+            Assert.StartsWith("echec", Assert.Single(Connecter(form, Fichier())))
         End Using
         Dim muette = Fichier()
         Using socat = Process.Start("socat", "pty,link=" & muette & ",raw,echo=0 pty,raw,echo=0"), form = Ouvrir()
@@ -55,7 +58,11 @@ Public Class TransfertTests
         Using form = Ouvrir()
             form.numeroZR.Value = 3
             Charger(form.fichier_dist_seul, form.OpenFileDialog1, "4.5", "7.25")
+            ' A stage that an empty file leaves with no point is sent empty.
+            form.numeroZR.Value = 4
+            Charger(form.fichier_dist_seul, form.OpenFileDialog1)
             Cliquer(form.envoi_dist)
+            form.numeroZR.Value = 3
             Charger(form.fichier_dist_seul, form.OpenFileDialog1, "1")
             Connecter(form, "/dev/ttyUSB0")
             Cliquer(form.lire)
