@@ -45,6 +45,18 @@ Friend Module Aide
         GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(boite, {New KeyEventArgs(Keys.Enter)})
     End Sub
 
+    ''' <summary>A speed and a distance typed in their boxes, then Enter in one of them.</summary>
+    Sub Saisir(form As REGULMASTER.form1, boite As TextBox, moyenne As String, distance As String)
+        form.moyenne_text.Text = moyenne
+        form.distance_text.Text = distance
+        Entree(boite)
+    End Sub
+
+    Sub Verifier(form As REGULMASTER.form1, moyennes As String(), distances As String())
+        Assert.Equal(moyennes, Lignes(form.liste_moy))
+        Assert.Equal(distances, Lignes(form.liste_dist))
+    End Sub
+
     ''' <summary>
     ''' Clicks a file button with a file of these lines chosen in its dialog; returns the messages
     ''' shown.

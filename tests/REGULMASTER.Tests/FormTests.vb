@@ -30,17 +30,12 @@ Public Class ListesTests
     Sub Un_clic_dans_les_moyennes_charge_la_ligne_et_Entree_la_modifie()
         Using form = Ouvrir()
             For Each paire In {({"45,5", "1,25"}), ({"50", "2"}), ({"60", "3"})}
-                form.moyenne_text.Text = paire(0)
-                form.distance_text.Text = paire(1)
-                Entree(form.distance_text)
+                Saisir(form, form.distance_text, paire(0), paire(1))
             Next
             form.liste_moy.SelectedIndex = 1
             Assert.Equal({"50", "2"}, {form.moyenne_text.Text, form.distance_text.Text})
-            form.moyenne_text.Text = "55"
-            form.distance_text.Text = "2,5"
-            Entree(form.moyenne_text)
-            Assert.Equal({"45,5", "55", "60"}, Lignes(form.liste_moy))
-            Assert.Equal({"1,25", "2,5", "3"}, Lignes(form.liste_dist))
+            Saisir(form, form.moyenne_text, "55", "2,5")
+            Verifier(form, {"45,5", "55", "60"}, {"1,25", "2,5", "3"})
         End Using
     End Sub
 

@@ -1,16 +1,5 @@
 ''' <summary>The table of average speeds and distances of a stage.</summary>
 Public Class TableTests
-    Private Shared Sub Saisir(form As REGULMASTER.form1, boite As TextBox, moyenne As String, distance As String)
-        form.moyenne_text.Text = moyenne
-        form.distance_text.Text = distance
-        Entree(boite)
-    End Sub
-
-    Private Shared Sub Verifier(form As REGULMASTER.form1, moyennes As String(), distances As String())
-        Assert.Equal(moyennes, Lignes(form.liste_moy))
-        Assert.Equal(distances, Lignes(form.liste_dist))
-    End Sub
-
     <Fact>
     Sub Entree_ajoute_une_paire_et_modifie_la_ligne_choisie()
         Using form = Ouvrir()
