@@ -171,7 +171,6 @@ Partial Public Class form1
                         i += 1
                     Loop
                 End If
-                binar = If(binar, "")
                 convHexBin = convHexBin & binar
                 j += 1
             Loop
@@ -402,14 +401,12 @@ Partial Public Class form1
             ' Rx_buff needs at least 4 elements. IEE(4) has upper bound 4, so five bytes are
             ' returned and the last stays 0.
             Dim IEE(4) As Byte
-            Dim ua, ub, uc, ud As Integer
-            Dim uabyte(3) As Byte
 
             IEE(0) = Rx_buff(0)
             IEE(1) = Rx_buff(1)
             ' Example: {0,0,0,127} gives 00 00 80 3F, which is 1.0.
             IEE(2) = (Rx_buff(2) And &H7F) Or ((Rx_buff(3) And &H1) << 7)
-            IEE(3) = CByte(Rx_buff(3) >> 1) Or (Rx_buff(2) And &H80)
+            IEE(3) = (Rx_buff(3) >> 1) Or (Rx_buff(2) And &H80)
 
             Return IEE
         End Function

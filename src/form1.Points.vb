@@ -469,8 +469,6 @@ finiafond:
     Private Sub choix_fichier_Click(sender As Object, e As EventArgs) Handles choix_fichier.Click
         ' Lines are read as "longitude,latitude". Field 0 goes to the longitude lists.
         Dim data_tab() As String
-        Dim latitudedecstr As String
-        Dim longitudedecstr As String
 
         Dim num_list_text As Byte
         Dim lecture_liste As String
@@ -566,7 +564,6 @@ finiafond:
     'lecture fichier des distances :
     Private Sub choix_fichier_distances_Click(sender As Object, e As EventArgs) Handles choix_fichier_distances.Click
 
-        Dim data_tab() As String
         Dim num_list_text As Byte
         Dim lecture_liste As String
         num_list_text = 0
@@ -620,8 +617,6 @@ finiafond:
     'lire un fichier latitude longitude distance d'un coup:
     Private Sub ouvrir_combine_Click(sender As Object, e As EventArgs) Handles ouvrir_combine.Click
         Dim data_tab() As String
-        Dim latitudedecstr As String
-        Dim longitudedecstr As String
 
         Dim num_list_text As Byte
         Dim lecture_liste As String

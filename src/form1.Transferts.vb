@@ -14,17 +14,11 @@ Partial Public Class form1
         Dim k As Byte
         Dim data(61) As Byte
         Dim udata As Byte
-        Dim rec As String
         Dim num_moy As Integer
 
         GroupBox3.Visible = True
         Label19.Visible = True
         Label19.Text = "RECEPTION DEPUIS REGULMASTER"
-        Dim poursuite As Single
-        poursuite = 300000
-        Dim suite As Long
-        suite = 0
-        Dim bytes() As Byte = BitConverter.GetBytes(poursuite)
         SerialPort1.Open()
 
         Try
@@ -62,7 +56,6 @@ Partial Public Class form1
 
                 Loop Until (k = 61)
                 'lecture data pour latitude et longitude 
-                j = 1
                 ' After the counts come all coordinate points, stage by stage in order 1 to 60, 8
                 ' bytes per point: 4 for latitude, then 4 for longitude. The distance pass below
                 ' must run only after this one, because the device sends in that order.
@@ -289,7 +282,6 @@ Partial Public Class form1
             ' before the first value.
             If (str_connexion = "envdonn") Then
                 System.Threading.Thread.Sleep(1000)
-                j = 1
                 Do
 
                     For j = 1 To 60
@@ -423,7 +415,6 @@ UI0:
     ByVal e As System.EventArgs) Handles fichier_dist_seul.Click
         Dim fichier As System.IO.StreamReader
         Dim ligne As String
-        Dim ligne_tab() As String
         Dim k As Integer
         k = 0
         If (OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK) Then
@@ -508,7 +499,6 @@ UI0:
     ByVal e As System.EventArgs) Handles envoi_dist.Click
 
 
-        Dim k As Byte
 
         Dim udata As Byte
         Dim ptab As Byte
@@ -534,7 +524,6 @@ UI0:
             ' The send starts only after the device answers "envdist".
             If (str_connexion = "envdist") Then
                 System.Threading.Thread.Sleep(1500)
-                j = 1
 
 
                 Do
