@@ -198,10 +198,10 @@ Partial Public Class form1
             ' Micro(4) has upper bound 4, so five bytes are returned; only indexes 0-3 are set and
             ' index 4 stays 0.
             Dim Micro(4) As Byte
+            Dim IeeeHex As String
+            Dim MicroBinary As String = ""
             Dim IeeeBinary As String
-            Dim IeeeBinary2 As String = ""
-            Dim MicroBinary As String
-            Dim MicroBinary2 As String
+            Dim signBit As String
             Dim uaByte As String
             Dim ubByte As String
             Dim ucByte As String
@@ -212,44 +212,44 @@ Partial Public Class form1
             Dim ud As Integer
             Dim z As Integer
 
-            IeeeBinary = BitConverter.ToString(BitConverter.GetBytes(IEEE))
+            IeeeHex = BitConverter.ToString(BitConverter.GetBytes(IEEE))
 
 
             ' BitConverter.ToString gives uppercase "AA-BB-CC-DD". Keeping chars 0,1,3,4,6,7,9,10
             ' drops the dashes and leaves 8 hex digits, first array byte first. Uppercase matters
             ' because convHexBin only matches "A" to "F".
-            IeeeBinary = IeeeBinary(0) + IeeeBinary(1) + IeeeBinary(3) + IeeeBinary(4) + IeeeBinary(6) + IeeeBinary(7) + IeeeBinary(9) + IeeeBinary(10)
+            IeeeHex = IeeeHex(0) + IeeeHex(1) + IeeeHex(3) + IeeeHex(4) + IeeeHex(6) + IeeeHex(7) + IeeeHex(9) + IeeeHex(10)
             ' The bit positions below hold for little-endian GetBytes output, as on Windows
             ' x86/x64. Chars 0-15 are the low mantissa bytes, 16 is exponent bit 0, 17-23 are the
             ' top mantissa bits, 24 is the sign and 25-31 are exponent bits 7-1.
-            MicroBinary = binaire_hexadecimal.convHexBin(IeeeBinary)
+            IeeeBinary = binaire_hexadecimal.convHexBin(IeeeHex)
             For z = 0 To 15
-                IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(z)
+                MicroBinary = MicroBinary & IeeeBinary.Chars(z)
 
             Next
             ' This moves the sign to the MSB of the third byte and makes the fourth byte the whole
             ' exponent, with its bit 0 taken from char 16 last. Example: 1.0 is IEEE 00 00 80 3F
             ' and becomes 0, 0, 0, 127; -1.0 becomes 0, 0, 128, 127.
-            MicroBinary2 = MicroBinary(24)
-            IeeeBinary2 = IeeeBinary2 & MicroBinary2
+            signBit = IeeeBinary(24)
+            MicroBinary = MicroBinary & signBit
             For z = 17 To 23
-                IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(z)
+                MicroBinary = MicroBinary & IeeeBinary.Chars(z)
 
             Next
             For z = 25 To 31
-                IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(z)
+                MicroBinary = MicroBinary & IeeeBinary.Chars(z)
             Next
-            IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(16)
+            MicroBinary = MicroBinary & IeeeBinary.Chars(16)
 
             uaByte = ""
             ubByte = ""
             ucByte = ""
             udByte = ""
             For z = 0 To 7
-                uaByte = uaByte & IeeeBinary2.Chars(0 + z)
-                ubByte = ubByte & IeeeBinary2.Chars(8 + z)
-                ucByte = ucByte & IeeeBinary2.Chars(16 + z)
-                udByte = udByte & IeeeBinary2.Chars(24 + z)
+                uaByte = uaByte & MicroBinary.Chars(0 + z)
+                ubByte = ubByte & MicroBinary.Chars(8 + z)
+                ucByte = ucByte & MicroBinary.Chars(16 + z)
+                udByte = udByte & MicroBinary.Chars(24 + z)
             Next
             ua = decimal_binaire.convBinDec(uaByte)
             ub = decimal_binaire.convBinDec(ubByte)
@@ -303,10 +303,10 @@ Partial Public Class form1
         ''' 0-255. Example: 1.0 gives "000000000127".
         ''' </summary>
         Public Shared Function IeeeToMicrochip(ByVal IEEE As Single) As String
+            Dim IeeeHex As String
+            Dim MicroBinary As String = ""
             Dim IeeeBinary As String
-            Dim IeeeBinary2 As String = ""
-            Dim MicroBinary As String
-            Dim MicroBinary2 As String
+            Dim signBit As String
             Dim uaByte As String
             Dim ubByte As String
             Dim ucByte As String
@@ -318,37 +318,37 @@ Partial Public Class form1
             Dim z As Integer
             Dim Microchip As String
 
-            IeeeBinary = BitConverter.ToString(BitConverter.GetBytes(IEEE))
+            IeeeHex = BitConverter.ToString(BitConverter.GetBytes(IEEE))
 
 
-            IeeeBinary = IeeeBinary(0) + IeeeBinary(1) + IeeeBinary(3) + IeeeBinary(4) + IeeeBinary(6) + IeeeBinary(7) + IeeeBinary(9) + IeeeBinary(10)
-            MicroBinary = binaire_hexadecimal.convHexBin(IeeeBinary)
+            IeeeHex = IeeeHex(0) + IeeeHex(1) + IeeeHex(3) + IeeeHex(4) + IeeeHex(6) + IeeeHex(7) + IeeeHex(9) + IeeeHex(10)
+            IeeeBinary = binaire_hexadecimal.convHexBin(IeeeHex)
             For z = 0 To 15
-                IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(z)
+                MicroBinary = MicroBinary & IeeeBinary.Chars(z)
 
             Next
             ' Same reordering as IeeeToMicrochipByte: the sign from char 24 goes to the third
             ' byte's MSB, and char 16 becomes the exponent's last bit.
-            MicroBinary2 = MicroBinary(24)
-            IeeeBinary2 = IeeeBinary2 & MicroBinary2
+            signBit = IeeeBinary(24)
+            MicroBinary = MicroBinary & signBit
             For z = 17 To 23
-                IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(z)
+                MicroBinary = MicroBinary & IeeeBinary.Chars(z)
 
             Next
             For z = 25 To 31
-                IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(z)
+                MicroBinary = MicroBinary & IeeeBinary.Chars(z)
             Next
-            IeeeBinary2 = IeeeBinary2 & MicroBinary.Chars(16)
+            MicroBinary = MicroBinary & IeeeBinary.Chars(16)
 
             uaByte = ""
             ubByte = ""
             ucByte = ""
             udByte = ""
             For z = 0 To 7
-                uaByte = uaByte & IeeeBinary2.Chars(0 + z)
-                ubByte = ubByte & IeeeBinary2.Chars(8 + z)
-                ucByte = ucByte & IeeeBinary2.Chars(16 + z)
-                udByte = udByte & IeeeBinary2.Chars(24 + z)
+                uaByte = uaByte & MicroBinary.Chars(0 + z)
+                ubByte = ubByte & MicroBinary.Chars(8 + z)
+                ucByte = ucByte & MicroBinary.Chars(16 + z)
+                udByte = udByte & MicroBinary.Chars(24 + z)
             Next
             ua = decimal_binaire.convBinDec(uaByte)
             ub = decimal_binaire.convBinDec(ubByte)
@@ -420,10 +420,10 @@ Partial Public Class form1
 
             Dim uaByte, ubByte, ucByte, udByte As String
             Dim z As Integer
-            Dim ByteInt, ByteInt2 As String
+            Dim MicroBinary, IeeeBinary As String
             Dim signBit As String
             Dim IEEE As Single
-            ByteInt2 = ""
+            IeeeBinary = ""
             Dim IeeeByte(3) As Byte
             uaByte = Microchip.Chars(0) & Microchip.Chars(1) & Microchip.Chars(2)
             ubByte = Microchip.Chars(3) & Microchip.Chars(4) & Microchip.Chars(5)
@@ -551,22 +551,22 @@ Partial Public Class form1
 
             ' This is exactly 32 digits, MSB of each byte first; the fixed indexes below depend on
             ' that width.
-            ByteInt = uaByte & ubByte & ucByte & udByte 'Byte auf 4 byte
+            MicroBinary = uaByte & ubByte & ucByte & udByte 'Byte auf 4 byte
 
             For z = 0 To 15
-                ByteInt2 = ByteInt2 & ByteInt.Chars(z) 'Mantisse 16 Bit
+                IeeeBinary = IeeeBinary & MicroBinary.Chars(z) 'Mantisse 16 Bit
             Next
             ' Char 31 is the last bit of the exponent byte and goes to the MSB of the third IEEE
             ' byte. The sign from char 16 goes to the MSB of the fourth byte, reversing the order
             ' built in IeeeToMicrochip.
-            ByteInt2 = ByteInt2 & ByteInt.Chars(31) 'Exponent Bit0
+            IeeeBinary = IeeeBinary & MicroBinary.Chars(31) 'Exponent Bit0
             For z = 17 To 23
-                ByteInt2 = ByteInt2 & ByteInt.Chars(z)
+                IeeeBinary = IeeeBinary & MicroBinary.Chars(z)
             Next
-            signBit = ByteInt.Chars(16) 'Vorzeichen
-            ByteInt2 = ByteInt2 & signBit
+            signBit = MicroBinary.Chars(16) 'Vorzeichen
+            IeeeBinary = IeeeBinary & signBit
             For z = 24 To 30
-                ByteInt2 = ByteInt2 & ByteInt.Chars(z)
+                IeeeBinary = IeeeBinary & MicroBinary.Chars(z)
             Next
 
             uaByte = ""
@@ -574,10 +574,10 @@ Partial Public Class form1
             ucByte = ""
             udByte = ""
             For z = 0 To 7
-                uaByte = uaByte & ByteInt2.Chars(0 + z)
-                ubByte = ubByte & ByteInt2.Chars(8 + z)
-                ucByte = ucByte & ByteInt2.Chars(16 + z)
-                udByte = udByte & ByteInt2.Chars(24 + z)
+                uaByte = uaByte & IeeeBinary.Chars(0 + z)
+                ubByte = ubByte & IeeeBinary.Chars(8 + z)
+                ucByte = ucByte & IeeeBinary.Chars(16 + z)
+                udByte = udByte & IeeeBinary.Chars(24 + z)
             Next
 
             uaInt = decimal_binaire.convBinDec(uaByte)
