@@ -186,9 +186,9 @@ Partial Public Class form1
         num_chang1 = -1
         modif = 0
 
-        Dim numchar As Integer
+        Dim dernier_point As Integer
 
-        numchar = num_chang1_tab(numeroZR.Value)
+        dernier_point = num_chang1_tab(numeroZR.Value)
 
         ' At most 70 averages/distances per zone. The first 0 distance ends the list, so a real
         ' distance of 0 hides the entries after it.
@@ -204,9 +204,9 @@ Partial Public Class form1
             End If
         Next
 
-        ' Adds points 0 through numchar. When numchar is -1 no point is added and the fields stay
-        ' empty.
-        For i = 0 To numchar Step 1
+        ' Adds points 0 through dernier_point. When dernier_point is -1 no point is added and
+        ' the fields stay empty.
+        For i = 0 To dernier_point Step 1
             latitudedec.Text = Convert.ToString(latitude_tab(numeroZR.Value, i))
             longitudedec.Text = Convert.ToString(longitude_tab(numeroZR.Value, i))
             distgps.Text = Convert.ToString(distance_gps_tab(numeroZR.Value, i)) / 1000

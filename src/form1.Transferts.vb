@@ -14,7 +14,7 @@ Partial Public Class form1
         Dim k As Byte
         Dim data(61) As Byte
         Dim udata As Byte
-        Dim num_moy As Integer
+        Dim dernier_point As Integer
 
         GroupBox3.Visible = True
         Label19.Visible = True
@@ -180,7 +180,7 @@ Partial Public Class form1
         modif = 0
 
 
-        num_moy = num_chang1_tab(numeroZR.Value)
+        dernier_point = num_chang1_tab(numeroZR.Value)
 
         i = 0
         Do
@@ -200,8 +200,8 @@ Partial Public Class form1
         Loop Until (i = 70)
 
 
-        ' num_moy is the last index, so this shows count points.
-        For i = 0 To num_moy
+        ' dernier_point is the last index, so this shows count points.
+        For i = 0 To dernier_point
 
             latitudedec.Text = Convert.ToString(latitude_tab(numeroZR.Value, i))
             longitudedec.Text = Convert.ToString(longitude_tab(numeroZR.Value, i))
@@ -357,13 +357,13 @@ Partial Public Class form1
                                     If Not (donnee_transmise(k) = donnee_recue2(k)) Then
                                         MessageBox.Show("echec1.")
 
-                                        GoTo UI0
+                                        GoTo finiafond
                                     End If
                                 Else
                                     If Not (donnee_transmise2(k - 4) = donnee_recue2(k)) Then
                                         MessageBox.Show("echec.")
 
-                                        GoTo UI0
+                                        GoTo finiafond
                                     End If
 
                                 End If
@@ -393,7 +393,7 @@ Partial Public Class form1
 
 ' Execution reaches this point after a mismatch and also after the Catch. After a failure the port
 ' is already closed, so no "fini1234" is sent.
-UI0:
+finiafond:
 
 
         If SerialPort1.IsOpen Then
@@ -580,7 +580,7 @@ UI0:
                             If Not ((donnee_recue(0) = donnee_transmise(0)) And (donnee_recue(1) = donnee_transmise(1)) And (donnee_recue(2) = donnee_transmise(2)) And (donnee_recue(3) = donnee_transmise(3))) Then
                                 MessageBox.Show("echec.")
 
-                                GoTo UI0
+                                GoTo finiafond
 
 
                             End If
@@ -605,7 +605,7 @@ UI0:
 
         End Try
 
-UI0:
+finiafond:
 
         System.Threading.Thread.Sleep(1000)
         ' After a failure the port is closed here, so "fini" goes out only after a finished or
